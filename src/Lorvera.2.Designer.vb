@@ -1,0 +1,64 @@
+Partial Class Lorvera
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblAnswerPos4 As System.Windows.Forms.Label
+    Friend WithEvents lblAnswerPos3 As System.Windows.Forms.Label
+    Friend WithEvents lblAnswerPos2 As System.Windows.Forms.Label
+    Friend WithEvents lblAnswerPos1 As System.Windows.Forms.Label
+    Friend WithEvents pnlAboutTest As System.Windows.Forms.Panel
+    Friend WithEvents lblAboutTest2 As System.Windows.Forms.Label
+    Friend WithEvents lblAboutTest1 As System.Windows.Forms.Label
+    Friend WithEvents lblAboutTheTest As System.Windows.Forms.Label
+    Friend WithEvents pnlSelectDeptContainer As System.Windows.Forms.Panel
+    Friend WithEvents pnlSelectDepartment As System.Windows.Forms.Panel
+    Friend WithEvents BtnDeptGalleyService As System.Windows.Forms.Button
+    Friend WithEvents BtnDeptSommelier As System.Windows.Forms.Button
+    Friend WithEvents BtnDeptButchery As System.Windows.Forms.Button
+    Friend WithEvents btnDeptBakery As System.Windows.Forms.Button
+    Friend WithEvents btnDeptHousekeeping As System.Windows.Forms.Button
+    Friend WithEvents btnDeptHotKitchen As System.Windows.Forms.Button
+    Friend WithEvents btnDeptBar As System.Windows.Forms.Button
+    Friend WithEvents btnDeptRestaurant As System.Windows.Forms.Button
+    Friend WithEvents btnDeptPastry As System.Windows.Forms.Button
+    Friend WithEvents lblSelectYourDepartment As System.Windows.Forms.Label
+    Friend WithEvents pnlReviewContainer As System.Windows.Forms.Panel
+    Friend WithEvents pnlUnAnsweredQuestions As System.Windows.Forms.Panel
+    Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblReview As System.Windows.Forms.Label
+    Friend WithEvents lblReviewTitle As System.Windows.Forms.Label
+    Friend WithEvents pnlSelectPosContainer As System.Windows.Forms.Panel
+    Friend WithEvents pnlSelectPosition As System.Windows.Forms.Panel
+    Friend WithEvents BtnPosEntryLevel As System.Windows.Forms.Button
+    Friend WithEvents BtnPosJuniorManagement As System.Windows.Forms.Button
+    Friend WithEvents lblSelectPositionLevel As System.Windows.Forms.Label
+    Friend WithEvents pnlSelectDepartment2 As System.Windows.Forms.Panel
+    Friend WithEvents BtnDeptBackToFirstLevel As System.Windows.Forms.Button
+    Friend WithEvents BtnDeptContinental As System.Windows.Forms.Button
+    Friend WithEvents BtnDeptAsian As System.Windows.Forms.Button
+    Friend WithEvents BtnDeptSouthAmerican As System.Windows.Forms.Button
+    Friend WithEvents BtnDeptIndian As System.Windows.Forms.Button
+    Friend WithEvents pnlSelectDepartmentPLUS As System.Windows.Forms.Panel
+    Friend WithEvents BtnDeptCulinaryPlus As System.Windows.Forms.Button
+    Friend WithEvents BtnDeptPastryPlus As System.Windows.Forms.Button
+    Friend WithEvents BtnDeptBakeryPlus As System.Windows.Forms.Button
+    Friend WithEvents BtnDeptButcheryPlus As System.Windows.Forms.Button
+    Friend WithEvents pnlEnterDetails As System.Windows.Forms.Panel
+    Friend WithEvents cbYear As System.Windows.Forms.ComboBox
+    Friend WithEvents cbMonth As System.Windows.Forms.ComboBox
+    Friend WithEvents cbDay As System.Windows.Forms.ComboBox
+    Friend WithEvents lblBirthDate As System.Windows.Forms.Label
+    Friend WithEvents lblNationality As System.Windows.Forms.Label
+    Friend WithEvents lblPositionName As System.Windows.Forms.Label
+    Friend WithEvents lblDocumentID As System.Windows.Forms.Label
+    Friend WithEvents lblLastName As System.Windows.Forms.Label
+    Friend WithEvents lblFirstName As System.Windows.Forms.Label
+    Friend WithEvents txtNationality As System.Windows.Forms.TextBox
+    Friend WithEvents txtPosition As System.Windows.Forms.TextBox
+    Friend WithEvents txtDocumentNo As System.Windows.Forms.TextBox
+    Friend WithEvents txtLName As System.Windows.Forms.TextBox
+    Friend WithEvents txtFName As System.Windows.Forms.TextBox
+    Friend WithEvents lblEnterYourDetails As System.Windows.Forms.Label
+    Friend WithEvents btnReviewAll As System.Windows.Forms.Button
+
+End Class
