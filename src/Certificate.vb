@@ -211,7 +211,7 @@ Public Class Certificate
         For i As Integer = 0 To lines - 1
             ' The dot is drawn in a transparent colour so each paragraph adds a line of height
             ' without visible text.
-            doc.Add(New Paragraph(".", New iTextSharp.text.Font(iTextSharp.text.Font.FontFamily.HELVETICA, 15, iTextSharp.text.Font.NORMAL, New BaseColor(System.Drawing.Color.Transparent))))
+            doc.Add(New Paragraph(".", New iTextSharp.text.Font(iTextSharp.text.Font.HELVETICA, 15, iTextSharp.text.Font.NORMAL, New BaseColor(System.Drawing.Color.Transparent))))
         Next
     End Sub
 
