@@ -108,7 +108,9 @@ Public Class Admin
     End Sub
 
     Private Sub Admin_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Application.Exit()
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then
+            Application.Exit()
+        End If
     End Sub
 
 End Class

@@ -544,6 +544,8 @@ Lorvera is a registered trademark or trademark of Lorvera Technical Proficiency 
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function NewUsedCredit() As Boolean
+        ' A failed signing is reported with False, as the other updates report it.
+        Try
         Dim intNewCreditNumber As Integer = (GetNumberOfRemainingTests() - 1)
 
         'set the license template data
@@ -579,6 +581,9 @@ Lorvera is a registered trademark or trademark of Lorvera Technical Proficiency 
         xdocSignedLicense.Save(strLicenseFile)
 
         Return (GetNumberOfRemainingTests() = intNewCreditNumber)
+        Catch ex As Exception
+            Return False
+        End Try
 
     End Function
 

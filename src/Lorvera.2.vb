@@ -214,7 +214,8 @@ Partial Public Class Lorvera
         End Select
     End Sub
     Private Sub HandleTabIndexChanged() Handles tabMainSteps.SelectedIndexChanged
-        If tabMainSteps.SelectedIndex = 1 Then
+        ' ValidateApplicantInfo itself ends on tab 1; the flag it set keeps it from validating again.
+        If tabMainSteps.SelectedIndex = 1 AndAlso Not g_blnIsValidApplicant Then
             ValidateApplicantInfo()
         End If
     End Sub

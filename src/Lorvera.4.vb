@@ -26,7 +26,8 @@ Partial Public Class Lorvera
     End Sub
 
     Private Sub Lorvera_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        If Splash.Global_blnCreateNewExam = False Then
+        ' Application.Exit closes this form again; Mono raises FormClosing for that too.
+        If Splash.Global_blnCreateNewExam = False AndAlso e.CloseReason <> CloseReason.ApplicationExitCall Then
             Application.Exit()
         End If
     End Sub
