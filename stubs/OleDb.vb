@@ -22,7 +22,10 @@ Namespace Global.System.Data.OleDb
             Dim mtcSource As Match = Regex.Match(strConnString, "Data Source=([^;]*)", RegexOptions.IgnoreCase)
             Dim objDataDirectory As Object = AppDomain.CurrentDomain.GetData("DataDirectory")
             Dim strDataDirectory As String = If(objDataDirectory Is Nothing, AppDomain.CurrentDomain.BaseDirectory, CStr(objDataDirectory))
-            strFilePath = mtcSource.Groups(1).Value.Replace("|DataDirectory|", strDataDirectory.TrimEnd("\"c, "/"c) & "\").Replace("\", Path.DirectorySeparatorChar)
+            strFilePath = mtcSource.Groups(1).Value.Replace("\", "/")
+            If strFilePath.StartsWith("|DataDirectory|", StringComparison.OrdinalIgnoreCase) Then
+                strFilePath = Path.Combine(strDataDirectory, strFilePath.Substring("|DataDirectory|".Length).TrimStart("/"c))
+            End If
             If Not blnFunctionsRegistered Then
                 SqliteFunction.RegisterFunction(GetType(AccessNow))
                 SqliteFunction.RegisterFunction(GetType(AccessInt))
