@@ -3,7 +3,6 @@
 ' are taken over the ones in System.Data. They hand the work to SQLite through Mono.Data.Sqlite, and
 ' turn the Access SQL that Lorvera sends (TOP n, #date# literals, NOW, INT, Rnd, ? by position) into
 ' SQLite SQL. The database file keeps its name, Lorvera_v2.mdb, and is an SQLite file.
-Imports System.Data.Common
 Imports System.Globalization
 Imports System.IO
 Imports System.Text.RegularExpressions
