@@ -59,12 +59,20 @@ Public Class Admin
     End Sub
 
     Private Sub btnRedeem_Click(sender As Object, e As EventArgs) Handles btnRedeem.Click
-        Dim strMessage As String = ""
-        If RedeemNewCredits(txtKeysFile.Text, strMessage) Then
-            MessageBox.Show("The credits were redeemed.", "Lorvera")
-        Else
-            MessageBox.Show(strMessage, "Lorvera")
+        If txtKeysFile.Text = "" Then
+            MessageBox.Show("Please select the keys file.", "Required Info", MessageBoxButtons.OK)
+            Exit Sub
         End If
+        Dim strMessage As String = ""
+        Try
+            If RedeemNewCredits(txtKeysFile.Text, strMessage) Then
+                MessageBox.Show("The credits were redeemed.", "Lorvera")
+            Else
+                MessageBox.Show(strMessage, "Lorvera")
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
         ShowLicense()
     End Sub
 

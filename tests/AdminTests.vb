@@ -40,19 +40,31 @@ Public Class AdminTests
     End Sub
 
     <Fact>
-    Public Sub KeysFileNotSignedByTheProviderIsNotRedeemed()
+    Public Sub KeysFileMissingUnreadableOrNotSignedByTheProviderIsNotRedeemed()
         OnOwnThread(Sub()
                         FreshInstallation()
                         WriteLicense(LicenseXml(0, "Lima"))
                         Dim strKeysFile As String = Path.Combine(WorkFolder, "keys.pdk")
                         File.WriteAllText(strKeysFile, SignedByAnotherKey("<Lorvera><purchases><key><serial>TEST-SERIAL</serial><license>K-1</license>" &
                                                                           "<quantity>100</quantity><date>2026/12/01 10:00:00</date></key></purchases></Lorvera>"))
+                        Dim strNotKeysFile As String = Path.Combine(WorkFolder, "notes.pdk")
+                        File.WriteAllText(strNotKeysFile, "100 credits")
                         Dim frm As New Lorvera.Admin
                         frm.Show()
                         Using msgs As New MessageBoxes
+                            Click(frm, "btnRedeem_Click")
+                            Assert.Equal("Please select the keys file.", msgs.All)
+                            Assert.Contains("Credits left: 0", frm.lblLicense.Text)
+
+                            frm.txtKeysFile.Text = strNotKeysFile
+                            Click(frm, "btnRedeem_Click")
+                            Assert.StartsWith("Data at the root level is invalid.", msgs.Texts(1))
+                            Assert.Contains("Credits left: 0", frm.lblLicense.Text)
+                            Assert.False(frm.IsDisposed)
+
                             frm.txtKeysFile.Text = strKeysFile
                             Click(frm, "btnRedeem_Click")
-                            Assert.Equal("Lorvera keys file is not valid.", msgs.All)
+                            Assert.Equal("Lorvera keys file is not valid.", msgs.Texts(2))
                         End Using
                         Assert.Contains("Credits left: 0", frm.lblLicense.Text)
                     End Sub)
