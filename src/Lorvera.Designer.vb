@@ -4,7 +4,6 @@ Partial Class Lorvera
     Friend WithEvents tmr As System.Windows.Forms.Timer
     Friend WithEvents TabPage1 As TabPage
     Friend WithEvents pnlHeader As Panel
-    Friend WithEvents pbxMainLogo As PictureBox
     Friend WithEvents TabPage2 As TabPage
     Friend WithEvents TabPage3 As TabPage
     Friend WithEvents TabPage4 As TabPage
@@ -16,13 +15,10 @@ Partial Class Lorvera
     Friend WithEvents btnPreviousStep As Button
     Friend WithEvents btnNextStep As Button
     Friend WithEvents pnlQuestionsControl As Panel
-    Friend WithEvents errValidator As ErrorProvider
-    Friend WithEvents ToolTip1 As ToolTip
     Friend WithEvents TabPage6 As TabPage
     Friend WithEvents pnlReviewControl As Panel
     Friend WithEvents btnFinishExam As Button
     Friend WithEvents btnFinishExamFromQuestions As Button
-    Friend WithEvents ImageList1 As ImageList
     Friend WithEvents btnStartNewExam As Button
     Friend WithEvents tabMainSteps As Dotnetrix.Controls.TabControl
     Friend WithEvents TabPage7 As TabPage
@@ -49,8 +45,6 @@ Partial Class Lorvera
     Friend WithEvents Label16 As Label
     Friend WithEvents Label14 As Label
     Friend WithEvents Label15 As Label
-    Friend WithEvents lblModule1 As Label
-    Friend WithEvents lblModule2 As Label
     Friend WithEvents lblTestResults As Label
     Friend WithEvents lblDocID As Label
     Friend WithEvents lblDocumentNo As Label
@@ -72,11 +66,7 @@ Partial Class Lorvera
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.tmr = New System.Windows.Forms.Timer(Me.components)
-        Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
-        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.errValidator = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.pnlHeader = New System.Windows.Forms.Panel()
-        Me.pbxMainLogo = New System.Windows.Forms.PictureBox()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.tabMainSteps = New Dotnetrix.Controls.TabControl()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
@@ -190,12 +180,8 @@ Partial Class Lorvera
         Me.Label16 = New System.Windows.Forms.Label()
         Me.lblResultsByModule = New System.Windows.Forms.Label()
         Me.pnlResultsByModule = New System.Windows.Forms.Panel()
-        Me.lblModule1 = New System.Windows.Forms.Label()
-        Me.lblModule2 = New System.Windows.Forms.Label()
         Me.btnStartNewExam = New System.Windows.Forms.Button()
-        CType(Me.errValidator, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnlHeader.SuspendLayout()
-        CType(Me.pbxMainLogo, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.SplitContainer1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SplitContainer1.Panel1.SuspendLayout()
         Me.SplitContainer1.Panel2.SuspendLayout()
@@ -230,28 +216,6 @@ Partial Class Lorvera
         'tmr
         '
         Me.tmr.Interval = 1000
-        '
-        'ImageList1
-        '
-        Me.ImageList1.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
-        Me.ImageList1.ImageSize = New System.Drawing.Size(16, 16)
-        Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
-        '
-        'ToolTip1
-        '
-        '
-        'errValidator
-        '
-        Me.errValidator.ContainerControl = Me
-        '
-        'pbxMainLogo
-        '
-        Me.pbxMainLogo.Location = New System.Drawing.Point(12, 5)
-        Me.pbxMainLogo.Name = "pbxMainLogo"
-        Me.pbxMainLogo.Size = New System.Drawing.Size(280, 70)
-        Me.pbxMainLogo.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.pbxMainLogo.TabIndex = 1
-        Me.pbxMainLogo.TabStop = False
         '
         'tabMainSteps
         '
@@ -1493,28 +1457,10 @@ Partial Class Lorvera
         '
         'pnlResultsByModule
         '
-        Me.pnlResultsByModule.Controls.Add(Me.lblModule1)
-        Me.pnlResultsByModule.Controls.Add(Me.lblModule2)
         Me.pnlResultsByModule.Location = New System.Drawing.Point(20, 390)
         Me.pnlResultsByModule.Name = "pnlResultsByModule"
         Me.pnlResultsByModule.Size = New System.Drawing.Size(950, 250)
         Me.pnlResultsByModule.TabIndex = 107
-        '
-        'lblModule1
-        '
-        Me.lblModule1.AutoSize = True
-        Me.lblModule1.Location = New System.Drawing.Point(15, 15)
-        Me.lblModule1.Name = "lblModule1"
-        Me.lblModule1.TabIndex = 108
-        Me.lblModule1.Text = "Module 1:"
-        '
-        'lblModule2
-        '
-        Me.lblModule2.AutoSize = True
-        Me.lblModule2.Location = New System.Drawing.Point(15, 47)
-        Me.lblModule2.Name = "lblModule2"
-        Me.lblModule2.TabIndex = 109
-        Me.lblModule2.Text = "Module 2:"
         '
         'btnStartNewExam
         '
@@ -1608,9 +1554,7 @@ Partial Class Lorvera
         Me.SplitContainer1.Panel2.ResumeLayout(False)
         CType(Me.SplitContainer1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.SplitContainer1.ResumeLayout(False)
-        CType(Me.pbxMainLogo, System.ComponentModel.ISupportInitialize).EndInit()
         Me.pnlHeader.ResumeLayout(False)
-        CType(Me.errValidator, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub

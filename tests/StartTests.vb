@@ -7,6 +7,7 @@ Public Class StartTests
     Public Sub StartWithoutLicenseOpensTheAdminWindow()
         OnOwnThread(Sub()
                         FreshInstallation()
+                        SplashExamWindow = New Lorvera.Lorvera
                         Using msgs As New MessageBoxes
                             Dim frmSplash As New Lorvera.Splash
                             frmSplash.Show()
@@ -14,6 +15,26 @@ Public Class StartTests
                             Assert.Equal("The file was not found." & vbCrLf & "Please contact the system admininstrator.", msgs.All)
                             Assert.Equal("There is no license file.", OpenForm(Of Lorvera.Admin)().lblLicense.Text)
                         End Using
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StartANewTestClosesTheExamWindowAndShowsANewOne()
+        OnOwnThread(Sub()
+                        FreshInstallation()
+                        Dim frmOld As Lorvera.Lorvera = OpenExamWindow(True)
+                        Dim frmSplash As Lorvera.Splash = Application.OpenForms.OfType(Of Lorvera.Splash)().Single()
+                        Directory.Delete(LicenseFolder, True)
+                        Using msgs As New MessageBoxes
+                            Click(frmOld, "btnStartNewExam_Click")
+                            Assert.Equal("The file was not found." & vbCrLf & "Please contact the system admininstrator.", msgs.All)
+                        End Using
+                        Assert.True(frmOld.IsDisposed)
+                        Assert.False(frmSplash.IsDisposed)
+                        Assert.NotSame(frmOld, SplashExamWindow)
+                        Assert.True(SplashExamWindow.Visible)
+                        Assert.NotNull(OpenForm(Of Lorvera.Admin)())
+                        Assert.False(Lorvera.Splash.Global_blnCreateNewExam)
                     End Sub)
     End Sub
 

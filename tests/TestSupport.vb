@@ -151,10 +151,16 @@ Friend Module TestSupport
     ''' licence file it opens the Admin window, closed here), then what Load runs on a good licence,
     ''' and a licence file with credits is there for what the exam reads of it.
     ''' </summary>
-    Friend Function OpenExamWindow() As Lorvera.Lorvera
+    Friend Function OpenExamWindow(Optional ByVal blnShownBySplash As Boolean = False) As Lorvera.Lorvera
         Dim frm As New Lorvera.Lorvera
         Using New MessageBoxes
-            frm.Show()
+            If blnShownBySplash Then
+                SplashExamWindow = frm
+                Dim frmSplash As New Lorvera.Splash
+                frmSplash.Show()
+            Else
+                frm.Show()
+            End If
         End Using
         OpenForm(Of Lorvera.Admin)().Dispose()
         frm.Show()
@@ -165,6 +171,19 @@ Friend Module TestSupport
         WriteLicense(LicenseXml(3, "Lima"))
         Return frm
     End Function
+
+    ''' <summary>
+    ''' The one exam window that Splash keeps for the whole process; a test that starts Splash puts a
+    ''' new one there first, since the window another test left is closed.
+    ''' </summary>
+    Friend Property SplashExamWindow As Lorvera.Lorvera
+        Get
+            Return CType(GetType(Lorvera.Splash).GetField("frmMain", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Lorvera.Lorvera)
+        End Get
+        Set(value As Lorvera.Lorvera)
+            GetType(Lorvera.Splash).GetField("frmMain", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, value)
+        End Set
+    End Property
 
     Friend Sub FillDetails(ByVal frm As Lorvera.Lorvera)
         frm.txtFName.Text = "Maria"
