@@ -149,7 +149,8 @@ Friend Module TestSupport
     ''' <summary>
     ''' The exam window as it stands after a good licence check. Its Load runs up to the check (with no
     ''' licence file it opens the Admin window, closed here), then what Load runs on a good licence,
-    ''' and a licence file with credits is there for what the exam reads of it.
+    ''' and a licence file with credits is there for what the exam reads of it. Shown by Splash, it is
+    ''' the window Splash keeps.
     ''' </summary>
     Friend Function OpenExamWindow(Optional ByVal blnShownBySplash As Boolean = False) As Lorvera.Lorvera
         Dim frm As New Lorvera.Lorvera
@@ -178,12 +179,14 @@ Friend Module TestSupport
     ''' </summary>
     Friend Property SplashExamWindow As Lorvera.Lorvera
         Get
-            Return CType(GetType(Lorvera.Splash).GetField("frmMain", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Lorvera.Lorvera)
+            Return CType(SplashExamWindowField.GetValue(Nothing), Lorvera.Lorvera)
         End Get
         Set(value As Lorvera.Lorvera)
-            GetType(Lorvera.Splash).GetField("frmMain", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, value)
+            SplashExamWindowField.SetValue(Nothing, value)
         End Set
     End Property
+
+    Private ReadOnly SplashExamWindowField As FieldInfo = GetType(Lorvera.Splash).GetField("frmMain", BindingFlags.NonPublic Or BindingFlags.Static)
 
     Friend Sub FillDetails(ByVal frm As Lorvera.Lorvera)
         frm.txtFName.Text = "Maria"
