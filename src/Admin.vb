@@ -107,6 +107,10 @@ Public Class Admin
             MessageBox.Show("Please select an applicant.", "Required Info", MessageBoxButtons.OK)
             Exit Sub
         End If
+        If Not LicenseExist() Then
+            MessageBox.Show("There is no license file.", "Lorvera")
+            Exit Sub
+        End If
         Using frmCertificate As New Certificate
             frmCertificate.numApplicantID = CInt(lstApplicants.SelectedValue)
             frmCertificate.strLocation = GetLocation()

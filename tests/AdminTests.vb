@@ -101,6 +101,13 @@ Public Class AdminTests
                         Assert.Empty(Application.OpenForms.OfType(Of Lorvera.Certificate)())
                         Assert.Equal("South American Kitchen", Lorvera.Certificate.GetDepartment(
                                      Query("SELECT DEPT_Name FROM _vwGetDepartmentFromTestResults WHERE APP_ID = 2 AND (MOD_ID = 5 OR MOD_ID = 22) ORDER BY ANSWER_ID DESC")))
+                        ' with no licence file the certificate is refused, and no second one is written
+                        File.Delete(Path.Combine(LicenseFolder, "license.config"))
+                        Using msgs As New MessageBoxes
+                            Click(frm, "btnCertificate_Click")
+                            Assert.Equal({"There is no license file."}, msgs.Texts)
+                        End Using
+                        Assert.Single(Directory.GetFiles(Path.Combine(WorkFolder, "Certificates"), "*.pdf"))
                     End Sub)
     End Sub
 
