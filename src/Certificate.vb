@@ -223,6 +223,12 @@ Public Class Certificate
         If numApplicantID > 0 AndAlso Not String.IsNullOrEmpty(Me.strLocation) Then
             Call LoadApplicantResult(numApplicantID)
             Call LoadResultsPerModule(numApplicantID)
+            ' A load that failed has shown its error; without the applicant and the results no
+            ' certificate is made.
+            If g_rwApplicant Is Nothing OrElse g_dtResults Is Nothing Then
+                Me.Close()
+                Exit Sub
+            End If
             Call CreateCertificate()
             ' CreateCertificate has already closed the document, so the file is complete before it
             ' is opened and printed.
@@ -253,10 +259,10 @@ Public Class Certificate
                 Dim SqlDs As New DataSet
                 SqlDa.Fill(SqlDS,"dtApplicant")
                 ' g_rwApplicant stays Nothing when no row matches or the query fails, and
-                ' CreateCertificate then fails on its first field read.
+                ' Certificate_Load then makes no certificate.
                 g_rwApplicant = SqlDS.Tables("dtApplicant").AsEnumerable().ElementAtOrDefault(0)
             Catch ex As Exception
-                
+                MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 IF SQLConn.State=ConnectionState.Open Then SQLConn.Close()
             End Try 
@@ -288,7 +294,7 @@ Public Class Certificate
                 SqlDa.Fill(SqlDS,"dtResults")
                 g_dtResults = SqlDS.Tables("dtResults")
             Catch ex As Exception
-                
+                MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 IF SQLConn.State=ConnectionState.Open Then SQLConn.Close()
             End Try 
@@ -297,8 +303,8 @@ Public Class Certificate
 
     ''' <summary>
     ''' Reads rows in blocks of five and returns the shared name of the first block whose five rows
-    ''' all hold the same DEPT_Name. With fewer than five rows it returns "". Once any two adjacent
-    ''' rows differ, blnTowDep stays True for every later block.
+    ''' all hold the same DEPT_Name. With fewer than five rows it returns "". blnTowDep is cleared
+    ''' at the end of each block, so a later block is judged on its own rows.
     ''' </summary>
     Public Shared Function GetDepartment(ByVal tblCertData As DataTable) As String
         Dim iCurrentAns As Integer = 0 'Stores current record number
@@ -318,6 +324,7 @@ Public Class Certificate
                     Return strPriorDep 'Return department name of current module
                 Else
                     iCurrentAns = 0
+                    blnTowDep = False
                 End If
             End If
         Next

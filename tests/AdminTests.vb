@@ -101,6 +101,23 @@ Public Class AdminTests
                         Assert.Empty(Application.OpenForms.OfType(Of Lorvera.Certificate)())
                         Assert.Equal("South American Kitchen", Lorvera.Certificate.GetDepartment(
                                      Query("SELECT DEPT_Name FROM _vwGetDepartmentFromTestResults WHERE APP_ID = 2 AND (MOD_ID = 5 OR MOD_ID = 22) ORDER BY ANSWER_ID DESC")))
+                        ' a query that fails is reported, and no certificate is made without its data
+                        For Each strTable As String In {"tblApplicants", "tblResults"}
+                            Query("ALTER TABLE " & strTable & " RENAME TO tblAway")
+                            Using msgs As New MessageBoxes
+                                Click(frm, "btnCertificate_Click")
+                                Assert.Contains("no such table: " & strTable, msgs.Texts.Single())
+                            End Using
+                            Query("ALTER TABLE tblAway RENAME TO " & strTable)
+                        Next
+                        Assert.Empty(Application.OpenForms.OfType(Of Lorvera.Certificate)())
+                        ' a block of five rows of one department after a block of two departments
+                        Dim dtBlocks As New DataTable
+                        dtBlocks.Columns.Add("DEPT_Name")
+                        For Each strName As String In {"Bar", "Bar", "Pastry", "Bar", "Bar", "Bakery", "Bakery", "Bakery", "Bakery", "Bakery"}
+                            dtBlocks.Rows.Add(strName)
+                        Next
+                        Assert.Equal("Bakery", Lorvera.Certificate.GetDepartment(dtBlocks))
                         ' with no licence file the certificate is refused, and no second one is written
                         File.Delete(Path.Combine(LicenseFolder, "license.config"))
                         Using msgs As New MessageBoxes
