@@ -285,19 +285,23 @@ Partial Public Class Lorvera
                 tranStart = objConn.BeginTransaction
                 objComm.Transaction = tranStart
                 ' The insert is committed only when exactly one row was added. In any other case
-                ' no commit is made.
+                ' no commit is made, and the throw reaches the Catch.
                 If objComm.ExecuteNonQuery = 1 Then
                     tranStart.Commit()
                     'Get the Application ID
                     objComm.Parameters.Clear()
                     ' The new applicant is taken to be the row with the highest App_ID, so App_ID
-                    ' must grow with each insert. If this read fails, g_numApplicantID keeps its
-                    ' previous value.
+                    ' must grow with each insert. If this read fails, the Catch sets
+                    ' g_numApplicantID to 0.
                     objComm.CommandText = "SELECT TOP 1 App_ID FROM tblApplicants ORDER BY App_ID DESC"
                     g_numApplicantID = CType(objComm.ExecuteScalar(), Integer)
+                Else
+                    Throw New ApplicationException("An error has been occurred, the applicant has not been stored correctly." & vbCrLf & "Please contact the system administrator.")
                 End If
                 objConn.Close()
             Catch ex As Exception
+                ' 0 tells StartExam that no applicant was saved, so no answer row is written.
+                g_numApplicantID = 0
                 MessageBox.Show(ex.Message)
             Finally
                 ' You must close the connection.
@@ -466,11 +470,20 @@ Partial Public Class Lorvera
     End Sub
     ''' <summary>
     ''' AddApplicant must run first. It sets g_numApplicantID, which every answer row inserted by
-    ''' LoadQuestions refers to.
+    ''' LoadQuestions refers to. Without the applicant, or without the 50 questions and their
+    ''' answer rows, the exam does not start and the department step shows again.
     ''' </summary>
     Public Sub StartExam()
         AddApplicant()
-        LoadQuestions()
+        If g_numApplicantID > 0 Then LoadQuestions()
+        If Not g_blnQuestionsInitiated Then
+            g_dtQuestions.Clear()
+            btnPreviousStep.Visible = True
+            pnlQuestionsControl.Visible = False
+            pnlMainControl.Visible = True
+            tabMainSteps.SelectedIndex = 3
+            Exit Sub
+        End If
         tmr.Enabled = True
         tmr.Start()
         g_datStart = Now

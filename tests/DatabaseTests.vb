@@ -37,6 +37,36 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub AStartThatFailsLeavesTheExamUnstartedAtTheDepartmentStep()
+        OnOwnThread(Sub()
+                        ' the applicant is not saved: no answer row is written, for any applicant
+                        FreshInstallation()
+                        Dim frm As Lorvera.Lorvera = OpenExamWindow()
+                        Query("ALTER TABLE tblApplicants RENAME TO tblAway")
+                        Using msgs As New MessageBoxes
+                            StartExam(frm, frm.BtnPosEntryLevel, frm.btnDeptBar)
+                            Assert.Contains("no such table: tblApplicants", msgs.Texts.Single())
+                        End Using
+                        Assert.Empty(Query("SELECT * FROM tblAnswers").Rows)
+                        Assert.False(frm.tmr.Enabled)
+                        Assert.Equal(3, frm.tabMainSteps.SelectedIndex)
+
+                        ' the department has too few questions in one of the position's modules
+                        FreshInstallation()
+                        frm = OpenExamWindow()
+                        Query("DELETE FROM tblQuestions WHERE Qus_ModuleID = 1 AND Qus_Number > 5")
+                        Using msgs As New MessageBoxes
+                            StartExam(frm, frm.BtnPosEntryLevel, frm.btnDeptBar)
+                            Assert.Equal({"An error has occurred, the number of questions loaded is incorrect." & vbCrLf & "Please contact the system administrator."}, msgs.Texts)
+                        End Using
+                        Assert.False(frm.tmr.Enabled)
+                        Assert.Equal(3, frm.tabMainSteps.SelectedIndex)
+                        Assert.True(frm.pnlMainControl.Visible)
+                        Assert.False(frm.pnlQuestionsControl.Visible)
+                    End Sub)
+    End Sub
+
+    <Fact>
     Public Sub QuestionsAreDrawnAtRandomFromTheModule()
         OnOwnThread(Sub()
                         FreshInstallation()
