@@ -143,8 +143,8 @@ Partial Public Class Lorvera
                     rbtnOption1.BackColor = Color.DarkOrange
                     rbtnOption1.ForeColor = Color.White
                     ' Setting Checked raises CheckedChanged and so OptionSelected. The stored
-                    ' answer already matches, so nothing is saved and only the colours and
-                    ' Qus_NeedUpdate change.
+                    ' answer already matches, so only the colours change, unless its save failed:
+                    ' then it is saved again.
                     rbtnOption1.Checked = True
                 End If
                 If g_dtQuestions.Rows(numQuestionOrder - 1).Item("Qus_Answer") = "B" Then
@@ -361,8 +361,9 @@ Partial Public Class Lorvera
         ' update the answer
         Dim strOption As String = rbtnOption.Tag
         ' The row is marked "yes" before saving and set back to "no" only when
-        ' UpdateQuestionAnswer returns True, so a failed save leaves the row marked unsaved.
-        If g_dtQuestions.Rows(g_numCurrentQuestion - 1).Item("Qus_Answer") <> strOption Then
+        ' UpdateQuestionAnswer returns True, so a failed save leaves the row marked unsaved and
+        ' the same answer is saved again when it is next selected.
+        If g_dtQuestions.Rows(g_numCurrentQuestion - 1).Item("Qus_Answer") <> strOption OrElse g_dtQuestions.Rows(g_numCurrentQuestion - 1).Item("Qus_NeedUpdate") = "yes" Then
             g_dtQuestions.Rows(g_numCurrentQuestion - 1).Item("Qus_NeedUpdate") = "yes"
             g_dtQuestions.Rows(g_numCurrentQuestion - 1).Item("Qus_Answer") = strOption
             If UpdateQuestionAnswer(g_dtQuestions.Rows(g_numCurrentQuestion - 1)) Then
@@ -411,8 +412,8 @@ Partial Public Class Lorvera
 
         txtAnswer.Text = strAnswer
 
-        ' update the answer
-        If g_dtQuestions.Rows(g_numCurrentQuestion - 1).Item("Qus_Answer") <> strAnswer Then
+        ' update the answer, or save again an answer whose save failed
+        If g_dtQuestions.Rows(g_numCurrentQuestion - 1).Item("Qus_Answer") <> strAnswer OrElse g_dtQuestions.Rows(g_numCurrentQuestion - 1).Item("Qus_NeedUpdate") = "yes" Then
             g_dtQuestions.Rows(g_numCurrentQuestion - 1).Item("Qus_NeedUpdate") = "yes"
             g_dtQuestions.Rows(g_numCurrentQuestion - 1).Item("Qus_Answer") = strAnswer
             If UpdateQuestionAnswer(g_dtQuestions.Rows(g_numCurrentQuestion - 1)) Then

@@ -116,6 +116,15 @@ Public Class ExamWindowTests
                             Run(frm, "Me_KeyPress", frm, New KeyPressEventArgs(ChrW(Asc(rw("Qus_CorrectOption").ToString().ToLower()))))
                             Assert.True(CBool(Query("SELECT Answer_IsCorrect FROM tblAnswers WHERE Answer_QuestionID = " & rw("Qus_ID")).Rows(0)(0)))
                             Assert.Empty(msgs.Texts)
+
+                            ' an answer whose save failed is saved when the question is shown again
+                            Dim strOther As String = If(rw("Qus_CorrectOption").ToString() = "A", "B", "A")
+                            Query("ALTER TABLE tblAnswers RENAME TO tblAway")
+                            Run(frm, "Me_KeyPress", frm, New KeyPressEventArgs(ChrW(Asc(strOther.ToLower()))))
+                            Assert.Single(msgs.Texts)
+                            Query("ALTER TABLE tblAway RENAME TO tblAnswers")
+                            Run(frm, "LoadQuestion", numQuestion)
+                            Assert.Equal(strOther, Query("SELECT Answer_SelectedOption FROM tblAnswers WHERE Answer_QuestionID = " & rw("Qus_ID")).Rows(0)(0))
                         End Using
                     End Sub)
     End Sub
@@ -153,6 +162,15 @@ Public Class ExamWindowTests
                             Click(frm, "btnPreviousQuestion_Click")
                             Assert.Equal(New Point(27 + 213 * Array.IndexOf(arrCorrect, "A"), 242), frm.lblDragAnswerA.Location)
                             Assert.Empty(msgs.Texts)
+
+                            ' an order whose save failed is saved when the same order is dropped again
+                            Dim lblFirst As Label = CType(frm.pnlQuestionHolderM.Controls("lblDragAnswer" & arrCorrect(0)), Label)
+                            Query("ALTER TABLE tblAnswers RENAME TO tblAway")
+                            Drag(lblFirst, New Point(30, 460))
+                            Assert.Single(msgs.Texts)
+                            Query("ALTER TABLE tblAway RENAME TO tblAnswers")
+                            Drag(lblFirst, New Point(30, 460))
+                            Assert.Equal("-," & String.Join(",", arrCorrect.Skip(1)), Query("SELECT Answer_SelectedOption FROM tblAnswers WHERE Answer_QuestionID = " & rw("Qus_ID")).Rows(0)(0))
                         End Using
                     End Sub)
     End Sub
