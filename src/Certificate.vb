@@ -231,12 +231,16 @@ Public Class Certificate
             End If
             Call CreateCertificate()
             ' CreateCertificate has already closed the document, so the file is complete before it
-            ' is opened and printed.
+            ' is opened and printed. The browser loads it on its own time: brwsr_DocumentCompleted
+            ' prints it once it is loaded.
             Process.Start(strFileName)
             brwsr.Url = New System.Uri(Me.strFileName)
-            brwsr.ShowPrintDialog()
-            Me.Close()
         End If
+    End Sub
+
+    Private Sub brwsr_DocumentCompleted(sender As Object, e As WebBrowserDocumentCompletedEventArgs) Handles brwsr.DocumentCompleted
+        brwsr.ShowPrintDialog()
+        Me.Close()
     End Sub
 
     'Load applicant results from DB
