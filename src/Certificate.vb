@@ -92,117 +92,122 @@ Public Class Certificate
 
         'Page setup
         Dim fs As New System.IO.FileStream(strFileName, FileMode.Create, FileAccess.Write, FileShare.None)
-        ' The margins only affect doc.Add content. Everything else is placed at absolute
-        ' coordinates.
-        Dim doc As New iTextSharp.text.Document(New iTextSharp.text.Rectangle(PageSize.A4), 10, 10, 5, 6)
-        Dim writer As PdfWriter = PdfWriter.GetInstance(doc, fs)
-        doc.Open()
-        Dim cb As PdfContentByte = writer.DirectContent
+        Try
+            ' The margins only affect doc.Add content. Everything else is placed at absolute
+            ' coordinates.
+            Dim doc As New iTextSharp.text.Document(New iTextSharp.text.Rectangle(PageSize.A4), 10, 10, 5, 6)
+            Dim writer As PdfWriter = PdfWriter.GetInstance(doc, fs)
+            doc.Open()
+            Dim cb As PdfContentByte = writer.DirectContent
 
-        'Add border
-        '------------------------------------------------------------
-        cb.SetColorStroke(New CMYKColor(1.0F, 0.0F, 0.0F, 0.0F))
-        cb.SetColorFill(New CMYKColor(0.0F, 0.0F, 1.0F, 0.0F))
-        cb.Rectangle(20, 20, PageSize.A4.Width - 40, PageSize.A4.Height - 40)
-        cb.ClosePathStroke()
-        ' A second rectangle 2pt outside the first gives the double border.
-        cb.Rectangle(18, 18, PageSize.A4.Width - 36, PageSize.A4.Height - 36)
-        cb.ClosePathStroke()
+            'Add border
+            '------------------------------------------------------------
+            cb.SetColorStroke(New CMYKColor(1.0F, 0.0F, 0.0F, 0.0F))
+            cb.SetColorFill(New CMYKColor(0.0F, 0.0F, 1.0F, 0.0F))
+            cb.Rectangle(20, 20, PageSize.A4.Width - 40, PageSize.A4.Height - 40)
+            cb.ClosePathStroke()
+            ' A second rectangle 2pt outside the first gives the double border.
+            cb.Rectangle(18, 18, PageSize.A4.Width - 36, PageSize.A4.Height - 36)
+            cb.ClosePathStroke()
 
-        'Add Organization logo
-        '---------------------------------------------------
-        Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(Environment.CurrentDirectory & "\logo.png")
-        logo.ScaleToFit(280, 110)
-        logo.SetAbsolutePosition(30, PageSize.A4.Height - 95)
-        doc.Add(logo)
+            'Add Organization logo
+            '---------------------------------------------------
+            Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(Environment.CurrentDirectory & "\logo.png")
+            logo.ScaleToFit(280, 110)
+            logo.SetAbsolutePosition(30, PageSize.A4.Height - 95)
+            doc.Add(logo)
 
-        cb.SetColorFill(New CMYKColor(1.0F, 0.0F, 0.0F, 0.0F))
-        ' Band from y=610 to 680, behind the white title lines at 660 and 630.
-        cb.Rectangle(20, 610, (PageSize.A4.Width - 40), 70)
-        cb.FillStroke()
+            cb.SetColorFill(New CMYKColor(1.0F, 0.0F, 0.0F, 0.0F))
+            ' Band from y=610 to 680, behind the white title lines at 660 and 630.
+            cb.Rectangle(20, 610, (PageSize.A4.Width - 40), 70)
+            cb.FillStroke()
 
-        'certificate title
-        '---------------------------------------------------------
-        cb.BeginText()
-        cb.SetFontAndSize(f_cb, 26)
-        cb.SetTextMatrix(70, 705)
-        cb.ShowText("Certificate")
+            'certificate title
+            '---------------------------------------------------------
+            cb.BeginText()
+            cb.SetFontAndSize(f_cb, 26)
+            cb.SetTextMatrix(70, 705)
+            cb.ShowText("Certificate")
 
-        'Candidate information
-        '------------------------------------------------------------------------
-        cb.SetFontAndSize(f_cb, 17)
+            'Candidate information
+            '------------------------------------------------------------------------
+            cb.SetFontAndSize(f_cb, 17)
 
-        ' The text must be white to show on the filled band.
-        cb.SetColorFill(New iTextSharp.text.BaseColor(Color.White))
-        cb.SetTextMatrix(30, 660)
-        cb.ShowText("This certificate is for Candidate:")
+            ' The text must be white to show on the filled band.
+            cb.SetColorFill(New iTextSharp.text.BaseColor(Color.White))
+            cb.SetTextMatrix(30, 660)
+            cb.ShowText("This certificate is for Candidate:")
 
-        cb.SetFontAndSize(f_cb, 22)
-        cb.SetTextMatrix(70, 630)
-        cb.ShowText(strCandidateName)
+            cb.SetFontAndSize(f_cb, 22)
+            cb.SetTextMatrix(70, 630)
+            cb.ShowText(strCandidateName)
 
-        'Add candidate details
-        '------------------------------------------------------------
-        cb.SetFontAndSize(f_cn, 16)
-        ' Back to black for text below the band.
-        cb.SetColorFill(New iTextSharp.text.BaseColor(Color.Black))
-        cb.SetTextMatrix(70, 580)
-        cb.ShowText(strDocNo)
-        cb.SetTextMatrix(70, 550)
-        cb.ShowText(strTestDate)
-        cb.SetTextMatrix(70, 520)
-        cb.ShowText(strLocation)
-        cb.SetTextMatrix(70, 490)
-        cb.ShowText(strBirthDate)
-        cb.SetTextMatrix(70, 460)
-        cb.ShowText(strNationality)
-        cb.SetTextMatrix(70, 430)
-        cb.ShowText(strPosition)
-        cb.SetTextMatrix(70, 400)
-        cb.ShowText(strPositionLevel)
+            'Add candidate details
+            '------------------------------------------------------------
+            cb.SetFontAndSize(f_cn, 16)
+            ' Back to black for text below the band.
+            cb.SetColorFill(New iTextSharp.text.BaseColor(Color.Black))
+            cb.SetTextMatrix(70, 580)
+            cb.ShowText(strDocNo)
+            cb.SetTextMatrix(70, 550)
+            cb.ShowText(strTestDate)
+            cb.SetTextMatrix(70, 520)
+            cb.ShowText(strLocation)
+            cb.SetTextMatrix(70, 490)
+            cb.ShowText(strBirthDate)
+            cb.SetTextMatrix(70, 460)
+            cb.ShowText(strNationality)
+            cb.SetTextMatrix(70, 430)
+            cb.ShowText(strPosition)
+            cb.SetTextMatrix(70, 400)
+            cb.ShowText(strPositionLevel)
 
-        cb.SetTextMatrix(70, 370)
-        cb.ShowText(strDepartment)
-        cb.SetTextMatrix(70, 340)
-        cb.ShowText(strComplitionTime)
+            cb.SetTextMatrix(70, 370)
+            cb.ShowText(strDepartment)
+            cb.SetTextMatrix(70, 340)
+            cb.ShowText(strComplitionTime)
 
-        cb.SetFontAndSize(f_cb, 16)
-        cb.SetTextMatrix(70, 270)
-        cb.ShowText(strTotalScore)
+            cb.SetFontAndSize(f_cb, 16)
+            cb.SetTextMatrix(70, 270)
+            cb.ShowText(strTotalScore)
 
-        'Write module results
-        '-------------------------------------------------------------------------------------------------------
-        cb.SetFontAndSize(f_cb, 16)
-        cb.SetColorFill(New BaseColor(System.Drawing.Color.Blue))
-        cb.SetTextMatrix(70, 210)
-        cb.ShowText("Module Results")
+            'Write module results
+            '-------------------------------------------------------------------------------------------------------
+            cb.SetFontAndSize(f_cb, 16)
+            cb.SetColorFill(New BaseColor(System.Drawing.Color.Blue))
+            cb.SetTextMatrix(70, 210)
+            cb.ShowText("Module Results")
 
-        cb.SetFontAndSize(f_cn, 16)
-        cb.SetColorFill(New BaseColor(System.Drawing.Color.Black))
+            cb.SetFontAndSize(f_cn, 16)
+            cb.SetColorFill(New BaseColor(System.Drawing.Color.Black))
 
-        Dim i As Integer = 1
-        Dim numModStartY As Single = 210
-        For Each rwModuleResults As DataRow In g_dtResults.Rows
-            ' Each module sits 30pt lower, from y=180 down. The seventh row lands at y=0, below
-            ' the border at 20, and no second page is added.
-            cb.SetTextMatrix(70, numModStartY - (i * 30))
-            ' Score as a percentage of the module weight, rounded to 2 places with banker's
-            ' rounding. For example, 7 of 8 gives 87.5 and 2 of 3 gives 66.67.
-            cb.ShowText(rwModuleResults("Mod_Name") & ": " & Math.Round(((rwModuleResults("Res_Score") / rwModuleResults("Mod_Weight")) * 100), 2, MidpointRounding.ToEven) & "%")
-            i += 1
-        Next
-        cb.EndText()
+            Dim i As Integer = 1
+            Dim numModStartY As Single = 210
+            For Each rwModuleResults As DataRow In g_dtResults.Rows
+                ' Each module sits 30pt lower, from y=180 down. The seventh row lands at y=0, below
+                ' the border at 20, and no second page is added.
+                cb.SetTextMatrix(70, numModStartY - (i * 30))
+                ' Score as a percentage of the module weight, rounded to 2 places with banker's
+                ' rounding. For example, 7 of 8 gives 87.5 and 2 of 3 gives 66.67.
+                cb.ShowText(rwModuleResults("Mod_Name") & ": " & Math.Round(((rwModuleResults("Res_Score") / rwModuleResults("Mod_Weight")) * 100), 2, MidpointRounding.ToEven) & "%")
+                i += 1
+            Next
+            cb.EndText()
 
-        ' The two rules at 300 and 240 frame the total score line at 270.
-        cb.MoveTo(40, 300)
-        cb.LineTo(PageSize.A4.Width - 40, 300)
-        cb.Stroke()
+            ' The two rules at 300 and 240 frame the total score line at 270.
+            cb.MoveTo(40, 300)
+            cb.LineTo(PageSize.A4.Width - 40, 300)
+            cb.Stroke()
 
-        cb.MoveTo(40, 240)
-        cb.LineTo(PageSize.A4.Width - 40, 240)
-        cb.Stroke()
+            cb.MoveTo(40, 240)
+            cb.LineTo(PageSize.A4.Width - 40, 240)
+            cb.Stroke()
 
-        doc.Close()
+            doc.Close()
+        Finally
+            ' Also on an error, such as a missing logo, the file is not left open.
+            fs.Close()
+        End Try
 
     End Sub
 

@@ -499,8 +499,10 @@ Partial Public Class Lorvera
         'Load Question and answer to DataTables. Each Applicant will have his own set of questions.
         LoadModules(g_numSelectedPosition)
         ' Each module adds up to Mod_MaxQuestions random questions for the selected department.
+        ' A query that failed returns Nothing and adds no question.
         For Each rwMod As DataRow In g_dtModules.Rows
-            g_dtQuestions.Merge(GetRandomQuestionByModuleAndDepartment(rwMod.Item("Mod_ID"), rwMod.Item("Mod_MaxQuestions"), g_numSelectedDepartment))
+            Dim dtModuleQuestions As DataTable = GetRandomQuestionByModuleAndDepartment(rwMod.Item("Mod_ID"), rwMod.Item("Mod_MaxQuestions"), g_numSelectedDepartment)
+            If dtModuleQuestions IsNot Nothing Then g_dtQuestions.Merge(dtModuleQuestions)
         Next
         ' The sum of Mod_MaxQuestions over the position's modules must be exactly 50, and each
         ' module must supply its full share. For example, modules of 20, 20 and 10 questions give

@@ -33,9 +33,11 @@ Partial Public Class Lorvera
                 Dim dtadapt As OleDbDataAdapter = New OleDbDataAdapter(cmdQueryDefault)
                 Dim oleDS As New DataSet
                 dtadapt.Fill(oleDS, "dtModules")
-                ' If Fill fails, g_dtModules keeps its previous value.
+                ' If Fill fails, the error is shown and g_dtModules is left empty.
                 g_dtModules = oleDS.Tables("dtModules")
             Catch ex As Exception
+                g_dtModules = New DataTable
+                MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 If oleConnDefault.State = ConnectionState.Open Then
                     oleConnDefault.Close()
@@ -69,7 +71,7 @@ Partial Public Class Lorvera
                 Return oleDS.Tables("dtQuestions")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
 
                 If oleConnDefault.State = ConnectionState.Open Then
@@ -80,7 +82,7 @@ Partial Public Class Lorvera
 
         End Using
 
-        ' Reached only when Fill throws, because the Catch swallows the error. Callers must handle
+        ' Reached only when Fill throws, after the Catch has shown the error. Callers must handle
         ' Nothing.
         Return Nothing
 

@@ -92,9 +92,6 @@ Public Class AdminTests
                         End Using
                         Dim arrCertificates() As String = Directory.GetFiles(Path.Combine(WorkFolder, "Certificates"), "*.pdf")
                         Assert.Single(arrCertificates)
-                        ' the certificate leaves its file stream to be closed by the collector
-                        GC.Collect()
-                        GC.WaitForPendingFinalizers()
                         Dim strPdf As String = File.ReadAllText(arrCertificates(0))
                         Assert.StartsWith("%PDF", strPdf)
                         Assert.Contains("%%EOF", strPdf)
