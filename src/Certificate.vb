@@ -2,9 +2,6 @@ Imports System.Drawing
 Imports System.IO
 Imports iTextSharp.text
 Imports iTextSharp.text.pdf
-Imports iTextSharp.text.html
-Imports iTextSharp.text.html.simpleparser
-Imports iTextSharp.text.xml
 
 Public Class Certificate
     Public numLorveraVersion As Integer = 0

@@ -1,13 +1,6 @@
 Option Explicit On
 Imports System.Data
 Imports System.Data.OleDb
-Imports iTextSharp.text
-Imports iTextSharp.text.pdf
-Imports System.Data.SqlClient
-Imports System.Math
-Imports System.Security
-Imports System.Security.Permissions
-Imports System.ComponentModel.MaskedTextProvider
 
 Partial Public Class Lorvera
     Inherits System.Windows.Forms.Form

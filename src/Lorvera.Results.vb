@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Data.SqlClient
-Imports Dotnetrix.Controls
 Imports System.Data.OleDb
 
 Partial Public Class Lorvera

@@ -1,6 +1,5 @@
 Imports System.Globalization
 Imports System.Threading
-Imports System.IO
 Imports Lorvera.LicenseHelper
 Imports System.Data.OleDb
 

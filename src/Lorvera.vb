@@ -1,9 +1,3 @@
-Imports Dotnetrix.Controls
-Imports System.Data.SqlClient
-Imports iTextSharp
-Imports iTextSharp.text
-Imports iTextSharp.text.pdf
-
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Lorvera
     Inherits System.Windows.Forms.Form
