@@ -19,8 +19,8 @@ Public Class Certificate
     ''' NOT_EMBEDDED means the PDF names these fonts without carrying them, so the viewer needs them
     ''' installed.
     ''' </summary>
-    Dim f_cb As BaseFont = BaseFont.CreateFont("ANTQUAB.TTF", BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
-    Dim f_cn As BaseFont = BaseFont.CreateFont("BKANT.TTF", BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
+    Dim bfBold As BaseFont = BaseFont.CreateFont("ANTQUAB.TTF", BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
+    Dim bfNormal As BaseFont = BaseFont.CreateFont("BKANT.TTF", BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
 
     'Pdf creation procedure
     '----------------------------------------------------------
@@ -82,8 +82,8 @@ Public Class Certificate
         End Using
 
         ' Hours leaves out whole days, so 25h 3m prints as 01:03:00.
-        Dim tspComplitionTime As TimeSpan = CDate(g_rwApplicant("App_ExamEnd")).Subtract(CDate(g_rwApplicant("App_ExamStart")))
-        Dim strComplitionTime As String = "Completion time: (h: m: s)  " & tspComplitionTime.Hours.ToString("00") & ":" & tspComplitionTime.Minutes.ToString("00") & ":" & tspComplitionTime.Seconds.ToString("00")
+        Dim tspCompletionTime As TimeSpan = CDate(g_rwApplicant("App_ExamEnd")).Subtract(CDate(g_rwApplicant("App_ExamStart")))
+        Dim strCompletionTime As String = "Completion time: (h: m: s)  " & tspCompletionTime.Hours.ToString("00") & ":" & tspCompletionTime.Minutes.ToString("00") & ":" & tspCompletionTime.Seconds.ToString("00")
 
         Dim strTotalScore As String = "Total Test Score: " & CSng(g_rwApplicant("App_TotalScore")).ToString("0.00") & "%"
 
@@ -122,26 +122,26 @@ Public Class Certificate
             'certificate title
             '---------------------------------------------------------
             cb.BeginText()
-            cb.SetFontAndSize(f_cb, 26)
+            cb.SetFontAndSize(bfBold, 26)
             cb.SetTextMatrix(70, 705)
             cb.ShowText("Certificate")
 
             'Candidate information
             '------------------------------------------------------------------------
-            cb.SetFontAndSize(f_cb, 17)
+            cb.SetFontAndSize(bfBold, 17)
 
             ' The text must be white to show on the filled band.
             cb.SetColorFill(New iTextSharp.text.BaseColor(Color.White))
             cb.SetTextMatrix(30, 660)
             cb.ShowText("This certificate is for Candidate:")
 
-            cb.SetFontAndSize(f_cb, 22)
+            cb.SetFontAndSize(bfBold, 22)
             cb.SetTextMatrix(70, 630)
             cb.ShowText(strCandidateName)
 
             'Add candidate details
             '------------------------------------------------------------
-            cb.SetFontAndSize(f_cn, 16)
+            cb.SetFontAndSize(bfNormal, 16)
             ' Back to black for text below the band.
             cb.SetColorFill(New iTextSharp.text.BaseColor(Color.Black))
             cb.SetTextMatrix(70, 580)
@@ -162,20 +162,20 @@ Public Class Certificate
             cb.SetTextMatrix(70, 370)
             cb.ShowText(strDepartment)
             cb.SetTextMatrix(70, 340)
-            cb.ShowText(strComplitionTime)
+            cb.ShowText(strCompletionTime)
 
-            cb.SetFontAndSize(f_cb, 16)
+            cb.SetFontAndSize(bfBold, 16)
             cb.SetTextMatrix(70, 270)
             cb.ShowText(strTotalScore)
 
             'Write module results
             '-------------------------------------------------------------------------------------------------------
-            cb.SetFontAndSize(f_cb, 16)
+            cb.SetFontAndSize(bfBold, 16)
             cb.SetColorFill(New BaseColor(System.Drawing.Color.Blue))
             cb.SetTextMatrix(70, 210)
             cb.ShowText("Module Results")
 
-            cb.SetFontAndSize(f_cn, 16)
+            cb.SetFontAndSize(bfNormal, 16)
             cb.SetColorFill(New BaseColor(System.Drawing.Color.Black))
 
             Dim i As Integer = 1
@@ -309,28 +309,28 @@ Public Class Certificate
 
     ''' <summary>
     ''' Reads rows in blocks of five and returns the shared name of the first block whose five rows
-    ''' all hold the same DEPT_Name. With fewer than five rows it returns "". blnTowDep is cleared
+    ''' all hold the same DEPT_Name. With fewer than five rows it returns "". blnTwoDep is cleared
     ''' at the end of each block, so a later block is judged on its own rows.
     ''' </summary>
     Public Shared Function GetDepartment(ByVal tblCertData As DataTable) As String
         Dim iCurrentAns As Integer = 0 'Stores current record number
         Dim strPriorDep As String = "" 'Stores the Department Name of prior record
-        Dim blnTowDep As Boolean = False 'Identifies if there are 2 distinct departments per module
+        Dim blnTwoDep As Boolean = False 'Identifies if there are 2 distinct departments per module
         'Loop to find and return the name of the Department of the current module
         For Each drRow As DataRow In tblCertData.Rows
             iCurrentAns += 1 'Increament current record number
             ' The first row of a block has no prior row to compare with, so it is skipped here.
             If iCurrentAns > 1 AndAlso strPriorDep <> drRow("DEPT_Name") Then 'Check for 2 diffrent department names within one module
-                blnTowDep = True
+                blnTwoDep = True
             End If
             strPriorDep = drRow("DEPT_Name")
             'Check to initialize variables if new module is reached
             If iCurrentAns = 5 Then
-                If blnTowDep = False Then 'Check if there is one distict department for that module
+                If blnTwoDep = False Then 'Check if there is one distinct department for that module
                     Return strPriorDep 'Return department name of current module
                 Else
                     iCurrentAns = 0
-                    blnTowDep = False
+                    blnTwoDep = False
                 End If
             End If
         Next
