@@ -61,7 +61,6 @@ Partial Public Class Lorvera
         tabMainSteps.SelectedIndex = 6
         CalculateResult()
         btnStartNewExam.Visible = True
-        Exit Sub
 
     End Sub
 
@@ -106,9 +105,9 @@ Partial Public Class Lorvera
 
         Next
 
-        Dim moduleScore As Single = 0
-        moduleScore = (numTotal / g_numMaxPoints) * 100
-        lblTotalScore.Text = "Total score: " & moduleScore.ToString("0.00") & "%"
+        Dim numTotalScore As Single = 0
+        numTotalScore = (numTotal / g_numMaxPoints) * 100
+        lblTotalScore.Text = "Total score: " & numTotalScore.ToString("0.00") & "%"
 
         Dim elapsed As TimeSpan = g_datFinish.Subtract(g_datStart)
         lblTimeLapsed.Text = "Time elapsed: " & elapsed.ToString("mm\:ss")
@@ -118,7 +117,7 @@ Partial Public Class Lorvera
         lblPosition.Text = txtPosition.Text
         lblTestDate.Text = g_datStart.ToString("dd MMM yyyy")
 
-        Dim i2 As Integer = 0
+        Dim numRow As Integer = 0
         pnlResultsByModule.Controls.Clear()
 
         For Each drResults As DataRow In g_dtResult.Rows
@@ -126,15 +125,15 @@ Partial Public Class Lorvera
             lblResult.Text = drResults("ModuleName") & ": " & Math.Round((drResults("Score") / drResults("Weight")) * 100, 2, MidpointRounding.ToEven) & "%"
 
             lblResult.AutoSize = True
-            lblResult.Location = New Point(15, 15 + (i2 * 32))
+            lblResult.Location = New Point(15, 15 + (numRow * 32))
             Me.pnlResultsByModule.Controls.Add(lblResult)
 
-            i2 = i2 + 1
+            numRow = numRow + 1
             Application.DoEvents()
         Next
 
         AddResultsByModule(g_dtResult)
-        UpdateResultScore(moduleScore)
+        UpdateResultScore(numTotalScore)
 
     End Sub
 
@@ -232,32 +231,28 @@ Partial Public Class Lorvera
         Splash.Global_blnCreateNewExam = True
         Splash.CreateNewExam()
 
-        Exit Sub
-
     End Sub
 
     Private Sub Me_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
-        Dim KeyPress As KeyPressEventArgs = e
-
         If TabPage4.Visible = True Then
             If g_dtQuestions.Rows(g_numCurrentQuestion - 1)("Qus_QuestionType") = "s" Then
 
-                If KeyPress.KeyChar = "a" Or KeyPress.KeyChar = "1" Then
+                If e.KeyChar = "a" Or e.KeyChar = "1" Then
                     rbtnOption1.Checked = True
                     rbtnOption2.Checked = False
                     rbtnOption3.Checked = False
                     rbtnOption4.Checked = False
-                ElseIf KeyPress.KeyChar = "b" Or KeyPress.KeyChar = "2" Then
+                ElseIf e.KeyChar = "b" Or e.KeyChar = "2" Then
                     rbtnOption1.Checked = False
                     rbtnOption2.Checked = True
                     rbtnOption3.Checked = False
                     rbtnOption4.Checked = False
-                ElseIf KeyPress.KeyChar = "c" Or KeyPress.KeyChar = "3" Then
+                ElseIf e.KeyChar = "c" Or e.KeyChar = "3" Then
                     rbtnOption1.Checked = False
                     rbtnOption2.Checked = False
                     rbtnOption3.Checked = True
                     rbtnOption4.Checked = False
-                ElseIf KeyPress.KeyChar = "d" Or KeyPress.KeyChar = "4" Then
+                ElseIf e.KeyChar = "d" Or e.KeyChar = "4" Then
                     rbtnOption1.Checked = False
                     rbtnOption2.Checked = False
                     rbtnOption3.Checked = False

@@ -262,13 +262,13 @@ Partial Public Class Lorvera
         tabMainSteps.SelectedIndex = 1
     End Sub
     Private Sub AddApplicant()
-        Dim datTest As Date = New DateTime(cbYear.Text, cbMonth.Text, cbDay.Text)
+        Dim datBirthDate As Date = New DateTime(cbYear.Text, cbMonth.Text, cbDay.Text)
         Using objConn = New OleDbConnection(g_strConnString)
             Dim objComm As New OleDbCommand
             objComm.Connection = objConn
             objComm.CommandText = "INSERT INTO tblApplicants " &
             "(App_FirstName, App_LastName, App_DocumentNo, App_Position, App_Nationality, App_BirthDate, App_Department, App_ExamStart) " &
-            "VALUES (?, ?, ?, ?, ?, #" & datTest.ToString & "#, " & g_numSelectedDepartment & ", #" & Now.ToString & "#)"
+            "VALUES (?, ?, ?, ?, ?, #" & datBirthDate.ToString & "#, " & g_numSelectedDepartment & ", #" & Now.ToString & "#)"
             objComm.Parameters.AddWithValue("@FirstName", txtFName.Text)
             objComm.Parameters.AddWithValue("@LastName", txtLName.Text)
             ' OLE DB ignores the parameter names; the ? placeholders are filled by position, so
