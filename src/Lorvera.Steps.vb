@@ -117,8 +117,6 @@ Partial Public Class Lorvera
         ' it.
         g_strConnString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=|DataDirectory|\Lorvera_v2.mdb;Persist Security Info=False;"
         Using objConn = New OleDbConnection(g_strConnString)
-            Dim objComm As New OleDbCommand
-            objComm.Connection = objConn
             Try
                 objConn.Open()
                 objConn.Close()
@@ -133,8 +131,6 @@ Partial Public Class Lorvera
         If blnFail = True Then
             g_strConnString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=|DataDirectory|\Lorvera_v2.mdb;Persist Security Info=False;"
             Using objConn = New OleDbConnection(g_strConnString)
-                Dim objComm As New OleDbCommand
-                objComm.Connection = objConn
                 Try
                     objConn.Open()
                     objConn.Close()
