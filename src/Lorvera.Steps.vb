@@ -409,7 +409,7 @@ Partial Public Class Lorvera
     ''' <summary>
     ''' This only switches to the second-level panel. The selected department is not changed.
     ''' </summary>
-    Private Sub btnHotKitchen_Click(sender As Object, e As EventArgs) Handles btnDeptHotKitchen.Click
+    Private Sub btnDeptHotKitchen_Click(sender As Object, e As EventArgs) Handles btnDeptHotKitchen.Click
         pnlSelectDepartment.Visible = False
         pnlSelectDepartment2.Visible = True
         pnlSelectDepartmentPLUS.Visible = False

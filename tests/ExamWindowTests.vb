@@ -72,7 +72,7 @@ Public Class ExamWindowTests
                         Assert.True(frm.pnlSelectDepartment.Visible)
                         Assert.False(frm.btnNextStep.Enabled)
 
-                        Click(frm, "btnHotKitchen_Click", frm.btnDeptHotKitchen)
+                        Click(frm, "btnDeptHotKitchen_Click", frm.btnDeptHotKitchen)
                         Assert.True(frm.pnlSelectDepartment2.Visible)
                         Click(frm, "btnDept2_Click", frm.BtnDeptIndian)
                         Assert.Equal("Indian Kitchen", CType(Member(frm, "g_drSelectedDepartment"), DataRow)("Dept_Name"))
